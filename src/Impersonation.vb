@@ -22,7 +22,7 @@ Public Class Impersonation
     ''' </summary>
     Public Declare Function FormatMessage Lib "kernel32.dll" Alias "FormatMessage" _
         (ByVal dwFlags As Integer, ByRef lpSource As IntPtr, ByVal dwMessageId As _
-        Integer, ByVal dwLanguageId As Integer, ByRef lpBuffer As String, ByVal _
+        Integer, ByVal dwLanguageId As Integer, <MarshalAs(UnmanagedType.LPStr)> ByRef lpBuffer As String, ByVal _
         nSize As Integer, ByRef Arguments As IntPtr) As Integer
 
     Public Declare Auto Function CloseHandle Lib "kernel32.dll" (ByVal handle As IntPtr) As Boolean

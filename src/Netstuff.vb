@@ -62,6 +62,10 @@ Public Module Netstuff
             End Get
         End Property
         Public Sub SetUncDrive(ByVal nDriveLetter As String)
+            Dim tUncPath As New System.Text.StringBuilder(MAX_PATH)
+            DriveLetter = nDriveLetter
+            Errcode = WNetGetConnection(Left(nDriveLetter, 1) + ":", tUncPath, MAX_PATH)
+            UncPath = tUncPath.ToString
         End Sub
     End Structure
     ''' <summary>
@@ -69,6 +73,8 @@ Public Module Netstuff
     ''' </summary>
     Public Const MAX_PATH As Integer = 260
     Public Const INVALID_HANDLE_VALUE As Integer = -1
+    Private Declare Function WNetGetConnection Lib "mpr.dll" Alias "WNetGetConnectionA" (ByVal lpLocalName As String, _
+        ByVal lpRemoteName As System.Text.StringBuilder, ByRef lpnLength As Integer) As UNCErrCodes
 
 
 End Module

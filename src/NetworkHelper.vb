@@ -155,6 +155,7 @@ Public Class NetworkHelper
 
     Public Shared Function GetPath(ByVal nDriveLetter As String) As Netstuff.NetDrive
         Dim tNetdrive As Netstuff.NetDrive
+        tNetdrive.SetUncDrive(nDriveLetter)
         Return tNetdrive
     End Function
 
