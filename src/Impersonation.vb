@@ -197,7 +197,7 @@ Public Class Impersonation
             strTest = "G:"
 
             ' This runs before Impersonate, under the caller's own logon.
-            startcmd("precheck")
+            startcmd("/c precheck")
 
             ' In SECURITY_IMPERSONATION_LEVEL, 2 is SecurityImpersonation. That level is needed
             ' for a token a thread can impersonate with.
@@ -214,7 +214,7 @@ Public Class Impersonation
             impersonatedUser = newId.Impersonate()
 
             ' This runs while the impersonation context is active.
-            startcmd("precheck")
+            startcmd("/c precheck")
             frm1 = New RemoteMapper.UserInterface.FrmSetUser
 
             ' Application.Run blocks until the form closes, so the whole message loop runs under
