@@ -57,20 +57,20 @@ Public Class cWshNetwork
                 _mainobj.RemoveNetworkDrive(strName, bForce, bUpdateProfile)
                 'netError like com exceptions, not convertable to error code
             Catch br As System.Runtime.InteropServices.COMException
-                If br.ErrorCode = &H800708CA Then
+                If br.ErrorCode = WshNetErrs.ErrorBadDeviceNameRem Then
                     'This network connection does not exist.
                     logerr("This network connection does not exist.")
                     _ErrCode = WshNetErrs.ErrorBadDeviceNameRem
-                ElseIf br.ErrorCode = &H800704C3 Then
+                ElseIf br.ErrorCode = WshNetErrs.ErrorMultiConnect Then
                     'Multiple connects to a server or shared resource by the same user, 
                     'using more than one user name, are not allowed. Disconnect
                     'setting up all connections to the server or shared resource and try again
                     _ErrCode = WshNetErrs.ErrorMultiConnect
                     logerr("multiconnects")
-                ElseIf br.ErrorCode = &H800704B0 Then
+                ElseIf br.ErrorCode = WshNetErrs.ErrorBadDeviceName Then
                     _ErrCode = WshNetErrs.ErrorBadDeviceName
                     logerr("bad device name")
-                ElseIf br.ErrorCode = &H80070055 Then
+                ElseIf br.ErrorCode = WshNetErrs.ErrorLocalDeviceInUse Then
                     _ErrCode = WshNetErrs.ErrorLocalDeviceInUse
                     logerr("The local device name is already in use.")
                 Else
@@ -102,20 +102,20 @@ Public Class cWshNetwork
                 _ErrCode = WshNetErrs.NoError
                 _mainobj.MapNetworkDrive(strLocalName, strRemoteName, bUpdateProfile, strUser, strPassword)
             Catch br As System.Runtime.InteropServices.COMException
-                If br.ErrorCode = &H80070520 Then
+                If br.ErrorCode = WshNetErrs.ErrorBadLogon Then
                     'A specified logon session does not exist
                     logerr("A specified logon session does not exist")
                     _ErrCode = WshNetErrs.ErrorBadLogon
-                ElseIf br.ErrorCode = &H800704C3 Then
+                ElseIf br.ErrorCode = WshNetErrs.ErrorMultiConnect Then
                     'Multiple connects to a server or shared resource by the same user, 
                     'using more than one user name, are not allowed. Disconnect
                     'setting up all connections to the server or shared resource and try again
                     _ErrCode = WshNetErrs.ErrorMultiConnect
                     logerr("multiconnects")
-                ElseIf br.ErrorCode = &H800704B0 Then
+                ElseIf br.ErrorCode = WshNetErrs.ErrorBadDeviceName Then
                     _ErrCode = WshNetErrs.ErrorBadDeviceName
                     logerr("bad device name")
-                ElseIf br.ErrorCode = &H80070055 Then
+                ElseIf br.ErrorCode = WshNetErrs.ErrorLocalDeviceInUse Then
                     _ErrCode = WshNetErrs.ErrorLocalDeviceInUse
                     logerr("The local device name is already in use.")
                 Else
