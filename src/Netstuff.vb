@@ -53,7 +53,7 @@ Public Module Netstuff
         Public Checked As Boolean
         Public ReadOnly Property HasError() As Boolean
             Get
-                Return Errcode <> 0
+                Return Errcode <> UNCErrCodes.NO_ERROR
             End Get
         End Property
         Public ReadOnly Property NotRedirect() As Boolean
