@@ -144,9 +144,9 @@ Public Class Impersonation
 
     End Function
     Public Shared Function ReportDriveStatus(ByVal drv As String) As String
-        Dim frm As Scripting.FileSystemObject = CreateObject("Scripting.FileSystemObject")
+        Dim fso As Scripting.FileSystemObject = CreateObject("Scripting.FileSystemObject")
         Dim strOut As String
-        If frm.DriveExists(drv) Then
+        If fso.DriveExists(drv) Then
             strOut = "Drive " + UCase(drv) + " exists."
         Else
             strOut = "Drive " + UCase(drv) + " doesn't exist."
