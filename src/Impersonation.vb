@@ -131,10 +131,10 @@ Public Class Impersonation
             FORMAT_MESSAGE_IGNORE_INSERTS
 
         Dim ptrlpSource As IntPtr = IntPtr.Zero
-        Dim prtArguments As IntPtr = IntPtr.Zero
+        Dim ptrArguments As IntPtr = IntPtr.Zero
 
         ' Language id 0 lets the system choose the message language.
-        Dim retVal As Integer = FormatMessage(dwFlags, ptrlpSource, errorCode, 0, lpMsgBuf, messageLength, prtArguments)
+        Dim retVal As Integer = FormatMessage(dwFlags, ptrlpSource, errorCode, 0, lpMsgBuf, messageLength, ptrArguments)
 
         If 0 = retVal Then
             Throw New Exception("Failed to format message for error code " + errorCode.ToString() + ". ")
