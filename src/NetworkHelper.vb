@@ -138,9 +138,9 @@ Public Structure MCPDriveInfo
 
 End Structure
 ''' <summary>
-''' Callers are directed to cwhshnetwork by the Obsolete attribute.
+''' Callers are directed to cWshNetwork by the Obsolete attribute.
 ''' </summary>
-<Obsolete("Use cwhshnetwork class for network drives")> _
+<Obsolete("Use cWshNetwork class for network drives")> _
 Public Class NetworkHelper
 
     ''' <summary>
